@@ -201,6 +201,7 @@ Partial Public Class DataSet2
         MyBase.Tables.Add(Me.tableMTUBPeriodData)
         Me.tableMTUMinuteData = New MTUMinuteDataDataTable
         MyBase.Tables.Add(Me.tableMTUMinuteData)
+        MyBase.Tables.Add(New HistoryDataDataTable)
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _

@@ -73,6 +73,15 @@ Module Globals
         Ask
     End Enum
 
+    ''' <summary>
+    ''' Compared with gbytLogLevel: Off writes nothing, Debug adds stack traces to logged
+    ''' exceptions, and the default 1 logs messages only.
+    ''' </summary>
+    Public Enum logLevel As Byte
+        Off = 0
+        Debug = 2
+    End Enum
+
     Friend Const REGISTRYSUBKEY As String = "Software\Eltazo Data\TEDHistoryEditor"
     Friend Const VERSION = "0.9"
     Friend Const TEDHISTORY As String = "http://TED6000/history/" 'CSV or raw data
