@@ -348,6 +348,7 @@ Public Class FormRegistry
 
 
         WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor", "Address", tbxAddress.Text, True)
+        TEDECCAddress = tbxAddress.Text
 
 
         ' MTU Values
