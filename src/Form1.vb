@@ -1038,14 +1038,14 @@ Public Class Form1
                 ' Section tags join a type code and a 1-based channel number, e.g. "[SD3]" for day
                 ' data of Spyder index 2, and "[END]" closes the file. Restore expects an MTU
                 ' section first.
-                For intChan = 0 To MTUCount - 1
+                For intChan = 0 To 3
                     If MTUEnabled(intChan) Then
                         ArchiveFile.Write_Archive_dt(sw, tblMTU_HData(intChan), "[MH" & intChan + 1 & "]")
                         ArchiveFile.Write_Archive_dt(sw, tblMTU_DData(intChan), "[MD" & intChan + 1 & "]")
                         ArchiveFile.Write_Archive_dt(sw, tblMTU_MData(intChan), "[MM" & intChan + 1 & "]")
                     End If
                 Next intChan
-                For intChan = 0 To SpyderCount - 1
+                For intChan = 0 To 31
                     If SpChannelEnabled(intChan) Then
                         ArchiveFile.Write_Archive_dt(sw, tblSP_HData(intChan), "[SH" & intChan + 1 & "]")
                         ArchiveFile.Write_Archive_dt(sw, tblSP_DData(intChan), "[SD" & intChan + 1 & "]")
