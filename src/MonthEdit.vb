@@ -10,14 +10,14 @@ Public Class MonthEdit
         ' showing the form. This raises DataSourceChanged, which resizes the grid.
         MyDataGridView1.DataSource = tblEdit
     End Sub
-    Private Sub MyDataGridView1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub MyDataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles MyDataGridView1.KeyDown
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Then
             e.Handled = True
         End If
     End Sub
-    Private Sub MyDataGridView1_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub MyDataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles MyDataGridView1.KeyUp
         Dim handled As Boolean
-        Dim col As Integer
+        Dim col As Integer = MyDataGridView1.CurrentCell.ColumnIndex
         Utilities.SuspendDrawing(MyDataGridView1)
         Select Case e.KeyCode
             Case Keys.Down

@@ -29,12 +29,12 @@ Public Class SetCheckDefaults
         ' Falls back to the recommended options when no defaults have been stored yet.
         If CheckDefaultsSet Then
             ' we have a previously specified setting.
-            lbxDup.SelectedItem = DupDeleteDefault
-            lbxMissing.SelectedItem = GapFillDefault
+            lbxDup.SelectedIndex = DupDeleteDefault
+            lbxMissing.SelectedIndex = GapFillDefault
         Else
             ' use the recommended settings
-            lbxDup.SelectedItem = DupDeleteSetting.EarlyValues
-            lbxMissing.SelectedItem = GapFillSetting.AvgValue
+            lbxDup.SelectedIndex = DupDeleteSetting.EarlyValues
+            lbxMissing.SelectedIndex = GapFillSetting.AvgValue
         End If
         ' The value fields start hidden and are shown only after the Specify option is confirmed.
         lblCost.Visible = False
@@ -103,7 +103,7 @@ Public Class SetCheckDefaults
             Else ' User does not wish to proceed
                 ' Reselecting the stored default raises this handler again, and that pass restores
                 ' the normal layout.
-                lbxMissing.SelectedValue = GapFillDefault
+                lbxMissing.SelectedIndex = GapFillDefault
             End If
         Else
             ' Any other option hides the value fields and restores the global save button.

@@ -445,7 +445,7 @@ Module Utilities
         ' Duplicates are deleted before gaps are filled, so fillers are never added beside rows
         ' about to be removed.
         If intDupCount > 0 Then Selective_Delete(table, datDupStart, dura, enDupDeleteMode)
-        If intGapCount > 0 Then Fill_Gaps(table, structGapArray, enGapFillMode, decSetPrice, sngSetPower)
+        If intGapCount > 0 And enGapFillMode <> GapFillSetting.None Then Fill_Gaps(table, structGapArray, enGapFillMode, decSetPrice, sngSetPower)
         Return True
 
     End Function
