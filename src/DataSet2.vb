@@ -153,7 +153,10 @@ Partial Class DataSet2
         End Function
     End Class
 
-    Public Class DefaultDataRow
+    ''' <summary>
+    ''' The columns that the source tables' rows and Form1's grid rows share.
+    ''' </summary>
+    Public MustInherit Class HistoryRowBase
         Inherits Global.System.Data.DataRow
 
         Protected Friend Sub New(ByVal rb As DataRowBuilder)
@@ -178,21 +181,29 @@ Partial Class DataSet2
             End Set
         End Property
 
-        Public Property Power As Single
-            Get
-                Return Me("Power")
-            End Get
-            Set(ByVal value As Single)
-                Me("Power") = value
-            End Set
-        End Property
-
         Public Property Cost As Decimal
             Get
                 Return Me("Cost")
             End Get
             Set(ByVal value As Decimal)
                 Me("Cost") = value
+            End Set
+        End Property
+    End Class
+
+    Public Class DefaultDataRow
+        Inherits HistoryRowBase
+
+        Protected Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+
+        Public Property Power As Single
+            Get
+                Return Me("Power")
+            End Get
+            Set(ByVal value As Single)
+                Me("Power") = value
             End Set
         End Property
     End Class
@@ -290,20 +301,11 @@ Partial Class DataSet2
     End Class
 
     Public Class HistoryDataRow
-        Inherits Global.System.Data.DataRow
+        Inherits HistoryRowBase
 
         Protected Friend Sub New(ByVal rb As DataRowBuilder)
             MyBase.New(rb)
         End Sub
-
-        Public Property TimeStamp As Date
-            Get
-                Return Me("TimeStamp")
-            End Get
-            Set(ByVal value As Date)
-                Me("TimeStamp") = value
-            End Set
-        End Property
 
         Public Property Energy As Single
             Get
@@ -311,24 +313,6 @@ Partial Class DataSet2
             End Get
             Set(ByVal value As Single)
                 Me("Energy") = value
-            End Set
-        End Property
-
-        Public Property Cost As Decimal
-            Get
-                Return Me("Cost")
-            End Get
-            Set(ByVal value As Decimal)
-                Me("Cost") = value
-            End Set
-        End Property
-
-        Public Property ID As Integer
-            Get
-                Return Me("ID")
-            End Get
-            Set(ByVal value As Integer)
-                Me("ID") = value
             End Set
         End Property
     End Class
