@@ -147,8 +147,8 @@ Public Class Gateway
                 If dblKW > dblPeakKW Then dblPeakKW = dblKW : dtPeak = dtStep
                 dtStep = dtNext
             Loop
-            Dim stamp As Date = If(intKind = 0 Or intKind = 1, dtTo, dtFrom)
-            sbExport.Append(String.Join(",", intChannel, stamp.ToString(TIMEFORMAT), Number(dblKWh, "0.000"), Number(dblKWh * dblRate, "0.00")))
+            Dim dtStamp As Date = If(intKind = 0 Or intKind = 1, dtTo, dtFrom)
+            sbExport.Append(String.Join(",", intChannel, dtStamp.ToString(TIMEFORMAT), Number(dblKWh, "0.000"), Number(dblKWh * dblRate, "0.00")))
             If Not blSpyder And intKind = 0 Then
                 sbExport.Append("," & Number(120 + 3 * Math.Sin(dtTo.Minute / 9.0), "0.0") & "," & Number(88 + 10 * Math.Cos(dtTo.Minute / 7.0), "0"))
             ElseIf Not blSpyder And intKind = 3 Then

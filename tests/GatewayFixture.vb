@@ -1,8 +1,8 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Starts the gateway stand-in of stubs/ on a free loopback port for a test class, with its own
-''' settings file.
+''' Starts the gateway stand-in of stubs/ on a free loopback port for a test class, with
+''' stubs/gateway-settings.xml.
 ''' </summary>
 Public Class GatewayFixture
     Implements IDisposable
