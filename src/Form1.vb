@@ -54,14 +54,14 @@ Public Class Form1
             'No address stored in Registry. Prompt user for one and obtain Web Service data
             If FormRegistry.ShowDialog <> Windows.Forms.DialogResult.OK Then
                 'Abort if not OK - i.e. user did not get input from ConnectionError form
-                Me.Close()
+                blCloseMe = True
             End If
         Else
             'Value obtained from Registry - load into variable and obtain Web Service data
             TEDECCAddress = strAddress
             If Not Get_RegistryData() Then
                 'Not OK - exit
-                Me.Close()
+                blCloseMe = True
             End If
         End If
 
@@ -73,7 +73,7 @@ Public Class Form1
         Next
 
         'Load the data into the dataGrid
-        Call Load_Data()
+        If Not blCloseMe Then Call Load_Data()
 
         ' Closing is left to Form1_Shown, which checks the same flag.
         If blCloseMe Then

@@ -782,7 +782,6 @@ Partial Class FormRegistry
         '
         'btnSave
         '
-        Me.btnSave.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnSave.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSave.Location = New System.Drawing.Point(43, 448)
         Me.btnSave.Name = "btnSave"
@@ -793,7 +792,6 @@ Partial Class FormRegistry
         '
         'btnQuit
         '
-        Me.btnQuit.DialogResult = System.Windows.Forms.DialogResult.Abort
         Me.btnQuit.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnQuit.Location = New System.Drawing.Point(543, 448)
         Me.btnQuit.Name = "btnQuit"

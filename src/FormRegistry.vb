@@ -276,10 +276,10 @@ Public Class FormRegistry
         Me.SuspendLayout()
 
         For counter = 1 To 24
+            Me.Controls.Item("lblSP" & counter.ToString).Text = counter.ToString
             If blSPEnabled(counter - 1) Then
                 Me.Controls.Item("tbxSP" & counter.ToString).Visible = True
                 Me.Controls.Item("lblSP" & counter.ToString).Visible = True
-                Me.Controls.Item("lblSP" & counter.ToString).Text = counter.ToString
                 Me.Controls.Item("tbxSP" & counter.ToString).Text = strSPNames(counter - 1)
             Else
                 Me.Controls.Item("tbxSP" & counter.ToString).Visible = False
@@ -311,13 +311,13 @@ Public Class FormRegistry
         '  Step through array from 9 to 32 to determine required channels
 
         For counter = 9 To 32
+            ' The second page shows channels 9 to 32 in boxes 1 to 24. For example, channel 9
+            ' goes to tbxSP1 and channel 32 to tbxSP24. The label carries the real channel
+            ' number, which is how lblSP1.Text tells which page is showing.
+            Me.Controls.Item("lblSP" & (counter - 8).ToString).Text = counter.ToString
             If blSPEnabled(counter - 1) Then
-                ' The second page shows channels 9 to 32 in boxes 1 to 24. For example, channel 9
-                ' goes to tbxSP1 and channel 32 to tbxSP24. The label carries the real channel
-                ' number, which is how lblSP1.Text tells which page is showing.
                 Me.Controls.Item("tbxSP" & (counter - 8).ToString).Visible = True
                 Me.Controls.Item("lblSP" & (counter - 8).ToString).Visible = True
-                Me.Controls.Item("lblSP" & (counter - 8).ToString).Text = counter.ToString
                 Me.Controls.Item("tbxSP" & (counter - 8).ToString).Text = strSPNames(counter - 1)
             Else
                 Me.Controls.Item("tbxSP" & (counter - 8).ToString).Visible = False
@@ -443,6 +443,9 @@ Public Class FormRegistry
         '  Save number of actual Spyders in use 
 
         WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Count", SpyderCount, False)
+
+        ' Set here, not on the button, so that the dialog stays open when there is nothing to save.
+        DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub
 

@@ -102,7 +102,7 @@ Partial Class MonthEdit
         Me.MyDataGridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.MyDataGridView1.ColumnHeadersHeight = 46
         Me.MyDataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-        Me.MyDataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn, Me.TimeStampDataGridViewTextBoxColumn, Me.CostDataGridViewTextBoxColumn, Me.PowerDataGridViewTextBoxColumn, Me.FixedCharge, Me.MinChargeDataGridViewTextBoxColumn, Me.DemandChargeDataGridViewTextBoxColumn, Me.DemandChargePPADataGridViewTextBoxColumn, Me.DemandChargeTimeDataGridViewTextBoxColumn, Me.DemandChargeTOUDataGridViewTextBoxColumn})
+        Me.MyDataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn, Me.TimeStampDataGridViewTextBoxColumn, Me.CostDataGridViewTextBoxColumn, Me.FixedCharge, Me.MinChargeDataGridViewTextBoxColumn, Me.DemandChargeDataGridViewTextBoxColumn, Me.DemandChargePPADataGridViewTextBoxColumn, Me.DemandChargeTimeDataGridViewTextBoxColumn, Me.DemandChargeTOUDataGridViewTextBoxColumn, Me.PowerDataGridViewTextBoxColumn})
         Me.MyDataGridView1.DataSource = Me.MTUBPeriodDataBindingSource
         Me.MyDataGridView1.DisableArrowKeys = True
         Me.MyDataGridView1.DisableDownArrow = False

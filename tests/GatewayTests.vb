@@ -23,6 +23,15 @@ Public Class GatewayTests
                          {frmSettings.tbxMTU1.Text, frmSettings.tbxMTU2.Text, frmSettings.tbxSP1.Text, frmSettings.tbxSP3.Text,
                           frmSettings.tbxSystemType.Text, frmSettings.tbxMeterRead.Text})
             Assert.Equal({True, False, False, True}, {frmSettings.tbxMTU2.Visible, frmSettings.tbxMTU3.Visible, frmSettings.tbxSP2.Visible, frmSettings.btnNextSP.Visible})
+
+            ' Paging back and forth shows each page again, with channel 9 (box 1 of page 2) unused.
+            frmSettings.btnNextSP.PerformClick()
+            frmSettings.btnPreviousSP.PerformClick()
+            Assert.True(frmSettings.tbxSP1.Visible)
+            Assert.Equal({"Kitchen", "1"}, {frmSettings.tbxSP1.Text, frmSettings.lblSP1.Text})
+            frmSettings.btnNextSP.PerformClick()
+            Assert.True(frmSettings.tbxSP18.Visible)
+            Assert.Equal({"Garage", "26"}, {frmSettings.tbxSP18.Text, frmSettings.lblSP18.Text})
             frmSettings.btnSave.PerformClick()
         End Using
         Assert.Equal(standIn.Address, TEDECCAddress)
