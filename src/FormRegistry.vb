@@ -223,6 +223,8 @@ Public Class FormRegistry
 
         ' Display required MTU, SP channels and Buttons to move to SPs beyond 24 if required
 
+        ' A retrieval shows the first Spyder page, so a dialog showing the second goes back first.
+        If lblSP1.Text <> "1" Then btnPreviousSP_Click(Me, New EventArgs)
 
         ' Step through array from 1 to 4
 

@@ -32,6 +32,11 @@ Public Class GatewayTests
             frmSettings.btnNextSP.PerformClick()
             Assert.True(frmSettings.tbxSP18.Visible)
             Assert.Equal({"Garage", "26"}, {frmSettings.tbxSP18.Text, frmSettings.lblSP18.Text})
+
+            ' A retrieval while the second page shows goes back to the first.
+            frmSettings.btnAutofill.PerformClick()
+            Assert.Equal({True, False}, {frmSettings.tbxSP3.Visible, frmSettings.tbxSP18.Visible})
+            Assert.Equal({"Dryer", "3"}, {frmSettings.tbxSP3.Text, frmSettings.lblSP3.Text})
             frmSettings.btnSave.PerformClick()
         End Using
         Assert.Equal(standIn.Address, TEDECCAddress)
