@@ -13,6 +13,8 @@ Public Class BackupAndArchiveTests
         MeterReadDay = 15
     End Sub
 
+    Private Shared ReadOnly strBilling() As String = {"TimeStamp", "Power", "Cost", "MinCharge", "FixedCharge", "DemandCharge", "DemandChargePPA", "DemandChargeTime", "DemandChargeTOU"}
+
     ''' <summary>
     ''' A table's rows as text, oldest first; charges compare by value, whatever their scale.
     ''' </summary>
@@ -72,7 +74,6 @@ Public Class BackupAndArchiveTests
                      Rows(Parse(Of DataSet2.MTUMinuteDataDataTable)(bytFile, 0UL, &HD000UL), "TimeStamp", "Power", "Cost", "Voltage", "PF"))
         Assert.Equal(Rows(tblDay, "TimeStamp", "Power", "Cost"),
                      Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, &H54000UL, &H3000UL, True, CByte(&HA4)), "TimeStamp", "Power", "Cost"))
-        Dim strBilling() As String = {"TimeStamp", "Power", "Cost", "MinCharge", "FixedCharge", "DemandCharge", "DemandChargePPA", "DemandChargeTime", "DemandChargeTOU"}
         Assert.Equal(Rows(tblBilling, strBilling), Rows(Parse(Of DataSet2.MTUBPeriodDataDataTable)(bytFile, &H60000UL, &H2000UL), strBilling))
         Assert.Equal(Rows(tblSpyderHour, "TimeStamp", "Power", "Cost"),
                      Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, &H128000UL + 2 * &H2000, &H2000UL, False, CByte(&HA5)), "TimeStamp", "Power", "Cost"))
@@ -99,7 +100,6 @@ Public Class BackupAndArchiveTests
         Assert.Equal("[MM1]", strTag)
         ArchiveFile.ReadArchive_dt(sr, tblBillingIn, strTag)
         Assert.Equal(Rows(tblHour, "TimeStamp", "Power", "Cost"), Rows(tblHourIn, "TimeStamp", "Power", "Cost"))
-        Dim strBilling() As String = {"TimeStamp", "Power", "Cost", "MinCharge", "FixedCharge", "DemandCharge", "DemandChargePPA", "DemandChargeTime", "DemandChargeTOU"}
         Assert.Equal(Rows(tblBilling, strBilling), Rows(tblBillingIn, strBilling))
 
         ' Appended to a table that holds the newest period already, only the older periods are added.
