@@ -60,15 +60,12 @@ Public Class BackupAndArchiveTests
         HistoryFile.AssembleHistoryData(bytBlock, &H2000UL, tblSpyderHour, &HA5)
         ' A blank run inside the block: the newer half of the records moves on to the next 4 KiB boundary.
         Dim intHalf As Integer = 36 * 14
-        Array.Copy(bytBlock, intHalf, bytFile, &H128000 + 2 * &H2000 + &H1000, intHalf)
-        Array.Resize(bytBlock, intHalf)
-        bytBlock.CopyTo(bytFile, &H128000 + 2 * &H2000)
-        For lngBlank As Integer = &H128000 + 2 * &H2000 + intHalf To &H128000 + 2 * &H2000 + &H1000 - 1
-            bytFile(lngBlank) = &HFF
+        Dim intSpyderBlock As Integer = &H128000 + 2 * &H2000
+        For intBlank As Integer = intSpyderBlock To intSpyderBlock + &H2000 - 1
+            bytFile(intBlank) = &HFF
         Next
-        For lngBlank As Integer = &H128000 + 2 * &H2000 + &H1000 + intHalf To &H128000 + 3 * &H2000 - 1
-            bytFile(lngBlank) = &HFF
-        Next
+        Array.Copy(bytBlock, 0, bytFile, intSpyderBlock, intHalf)
+        Array.Copy(bytBlock, intHalf, bytFile, intSpyderBlock + &H1000, intHalf)
 
         Assert.Equal(Rows(tblMinute, "TimeStamp", "Power", "Cost", "Voltage", "PF"),
                      Rows(Parse(Of DataSet2.MTUMinuteDataDataTable)(bytFile, 0UL, &HD000UL), "TimeStamp", "Power", "Cost", "Voltage", "PF"))
@@ -76,7 +73,7 @@ Public Class BackupAndArchiveTests
                      Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, &H54000UL, &H3000UL, True, CByte(&HA4)), "TimeStamp", "Power", "Cost"))
         Assert.Equal(Rows(tblBilling, strBilling), Rows(Parse(Of DataSet2.MTUBPeriodDataDataTable)(bytFile, &H60000UL, &H2000UL), strBilling))
         Assert.Equal(Rows(tblSpyderHour, "TimeStamp", "Power", "Cost"),
-                     Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, &H128000UL + 2 * &H2000, &H2000UL, False, CByte(&HA5)), "TimeStamp", "Power", "Cost"))
+                     Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, CULng(intSpyderBlock), &H2000UL, False, CByte(&HA5)), "TimeStamp", "Power", "Cost"))
     End Sub
 
     <Fact>
