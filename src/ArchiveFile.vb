@@ -9,9 +9,10 @@ Module ArchiveFile
 
         sw.WriteLine(strTag)
         For Each dr As DataRowView In dv
-            ' TimeStamp is kept in UTC but written in local time. The reader converts it back with
-            ' ToUniversalTime. Both sides use the current culture's format.
-            strData = dr.Item("TimeStamp").tolocaltime.ToString & ";"
+            ' TimeStamp is kept in UTC but written in local time with its UTC offset ("o"), so the
+            ' reader's ToUniversalTime restores it, even in the hour repeated when daylight saving
+            ' time ends.
+            strData = CDate(dr.Item("TimeStamp")).ToLocalTime.ToString("o") & ";"
             strData += dr.Item("Power").ToString & ";"
             strData += dr.Item("Cost").ToString & ";"
             sw.WriteLine(strData)
@@ -25,7 +26,7 @@ Module ArchiveFile
 
         sw.WriteLine(strTag)
         For Each dr As DataRowView In dv
-            strData = dr.Item("TimeStamp").tolocaltime.ToString & ";"
+            strData = CDate(dr.Item("TimeStamp")).ToLocalTime.ToString("o") & ";"
             strData += dr.Item("Power").ToString & ";"
             strData += dr.Item("Cost").ToString & ";"
             strData += dr.Item("MinCharge").ToString & ";"

@@ -848,8 +848,8 @@ Public Class Form1
         ReDim Preserve MTU_NewMData(intNewMData - 1)
         For Each MTUData As NewMonthHistory In MTU_NewMData
             ' Matches by timestamp rather than ID. Each queued entry must match exactly one row,
-            ' or an exception stops the update.
-            drMTU = table.Select("TimeStamp = #" & MTUData.dtTime & "#")
+            ' or an exception stops the update. A #date# filter is read in the invariant culture.
+            drMTU = table.Select("TimeStamp = #" & MTUData.dtTime.ToString(Globalization.CultureInfo.InvariantCulture) & "#")
             If drMTU.Count <> 1 Then Throw New ApplicationException("Unable to match timestamp on changed values with that on original data")
             drMTU(0).Cost = MTUData.sngCost
             drMTU(0).FixedCharge = MTUData.decFixedCharge
@@ -1186,13 +1186,20 @@ Public Class Form1
                     End Select
                     If strTest = Nothing Then Exit Do
                 Loop
+                ' A restore without blAppend has replaced the channel setup, so the counts and the
+                ' channel lists follow it.
+                If Not blAppend Then
+                    MTUCount = MTUEnabled.Take(4).Count(Function(blOn) blOn)
+                    SpyderCount = SpChannelEnabled.Take(32).Count(Function(blOn) blOn)
+                    Load_Listboxes()
+                End If
                 ' After any restore, the grids and list selection show MTU 1.
                 Call Load_Dataviews_dt(0)
                 'Ensure Mtu 1 is selected in listboxes
                 If lbxMTUs.Items.Count > 0 Then
                     btnMTUs_Click(0, New System.EventArgs())
                     lbxMTUs.SelectedIndex = 0
-                    lbxSpyders.SelectedIndex = 0
+                    If lbxSpyders.Items.Count > 0 Then lbxSpyders.SelectedIndex = 0
                 End If
                 MsgBox("Archive data read in successfully", , "Data Read")
             End Using
@@ -1252,7 +1259,7 @@ Archive_Data_Inconsistent:
         If lbxMTUs.Items.Count > 0 Then
             btnMTUs_Click(0, New System.EventArgs())
             lbxMTUs.SelectedIndex = 0
-            lbxSpyders.SelectedIndex = 0
+            If lbxSpyders.Items.Count > 0 Then lbxSpyders.SelectedIndex = 0
         End If
 
 
@@ -1306,12 +1313,12 @@ Archive_Data_Inconsistent:
         Dim result As DialogResult
         If blCurrIsSpyder Then Exit Sub
         'See if we need to do anything
-        If e.ColumnIndex = 2 Then
+        If e.ColumnIndex = 2 And e.RowIndex >= 0 Then
             'If column is cost, check if in editing mode, and whether or not we have already changed value - avoids maintaining 2 arrays
             'Get the current cell value in a form we can process
             dtStartPeriod = view.Rows(e.RowIndex).Cells(0).Value
             'fetch the current Billing Period table row to be updated by user
-            drMTU = tblMTU_MData(intCurrChannel).Select("TimeStamp = #" & dtStartPeriod & "#")
+            drMTU = tblMTU_MData(intCurrChannel).Select("TimeStamp = #" & dtStartPeriod.ToString(Globalization.CultureInfo.InvariantCulture) & "#")
             'Create and populate a row in the dialogue box dataTable
             drNewMTU = MonthlyBill.tblEdit.NewMTUBPeriodDataRow
             ' Looks for an earlier queued edit of the same period, so the dialog reopens with

@@ -95,9 +95,10 @@ Public Class FormRegistry
             webfile = client.DownloadString(address)
             doc.LoadXml(webfile)
 
-            ' Only direct children of the first node are read. Each must be an element; a comment
-            ' or text node fails the cast and ends in the Catch.
-            For Each feed As XmlElement In doc.FirstChild
+            ' Only direct children of the root element are read, so an XML declaration before it
+            ' is passed over. Each must be an element; a comment or text node fails the cast and
+            ' ends in the Catch.
+            For Each feed As XmlElement In doc.DocumentElement
                 With feed
 
                     ' The following are all "child items" of root: BasicInformation to V6 - DO NOT NEED ANY OF THEM
@@ -197,7 +198,7 @@ Public Class FormRegistry
             webfile = client.DownloadString(address)
             doc.LoadXml(webfile)
 
-            For Each feed As XmlElement In doc.FirstChild
+            For Each feed As XmlElement In doc.DocumentElement
                 If feed.Name = "MeterReadDate" Then
                     tbxMeterRead.Text = feed.InnerXml
                 End If
@@ -211,8 +212,9 @@ Public Class FormRegistry
             ' Catch any exception 
 
         Catch ex As Exception
-            ' blGotData keeps its earlier value, so a failure on the first retrieval leaves Save
-            ' blocked.
+            ' A failed retrieval blocks Save, so that no address is saved with data that did not
+            ' come from it.
+            blGotData = False
             MsgBox("Unable to obtain TED setup data. Either the address/URL you have given is incorrect, there is a network problem, or the ECC is malfunctioning. Please check the address you have entered and try again. If your TED system is working and everything seems to be correct, please contact support personnel.", vbOKOnly + vbExclamation, "TED data download failed")
             Exit Sub
         Finally

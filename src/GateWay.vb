@@ -89,9 +89,9 @@ Module GateWay
                     row.TimeStamp = hist.dtTime
                 ElseIf dura = dataDuration.month Then
                     Unpack_CSVData(strName(intPass), hist, True)
-                    ' Every monthly row is dated on MeterReadDay of its month. New DateTime throws
-                    ' if that day does not exist in the month, for example 31 for a June record.
-                    row.TimeStamp = DateTime.SpecifyKind(New DateTime(Year(hist.dtTime), Month(hist.dtTime), TEDHistoryEditor.MeterReadDay), DateTimeKind.Utc)
+                    ' Every monthly row is dated on MeterReadDay of its month, or on the month's
+                    ' last day when it is shorter, for example June 30 for a read day of 31.
+                    row.TimeStamp = DateTime.SpecifyKind(New DateTime(Year(hist.dtTime), Month(hist.dtTime), Math.Min(TEDHistoryEditor.MeterReadDay, Date.DaysInMonth(Year(hist.dtTime), Month(hist.dtTime)))), DateTimeKind.Utc)
                 Else
                     Unpack_CSVData(strName(intPass), hist, False)
                     ' Hour and minute rows keep the parsed time as is, unlike MTUMinuteData rows,
@@ -232,8 +232,8 @@ Module GateWay
                 row = table.NewMTUBPeriodDataRow
                 dt = Hist.dtTime
                 ' SpecifyKind only labels the value UTC and does not shift the clock time, so the
-                ' date stays on MeterReadDay.
-                row.TimeStamp = DateTime.SpecifyKind(New DateTime(Year(dt), Month(dt), TEDHistoryEditor.MeterReadDay), DateTimeKind.Utc)
+                ' date stays on MeterReadDay, or on the last day of a shorter month.
+                row.TimeStamp = DateTime.SpecifyKind(New DateTime(Year(dt), Month(dt), Math.Min(TEDHistoryEditor.MeterReadDay, Date.DaysInMonth(Year(dt), Month(dt)))), DateTimeKind.Utc)
                 row.Power = Hist.sngPower
                 row.Cost = Hist.sngCost
                 row.MinCharge = Hist.decMinCharge

@@ -179,9 +179,9 @@ Module HistoryFile
 
     ''' <summary>
     ''' Same walk as the minute version for records of header, timestamp, power and cost, with
-    ''' the header byte chosen by the caller. When the block's first byte is blank, lngStart
-    ''' moves one record on. lngOffset still starts at the block start, and both the loop end
-    ''' and Find_NextOffset's search limit shift by one record.
+    ''' the header byte chosen by the caller. When the block's first byte is blank, reading starts
+    ''' one record on. lngStart stays at the block start, so neither the loop nor Find_NextOffset's
+    ''' search passes the block end into the next block.
     ''' </summary>
     Private Sub ParseHistoryData(ByRef bytes() As Byte, ByVal lngOffset As ULong, ByVal lngBlockSize As ULong, ByRef table As DataSet2.DefaultDataDataTable, Optional ByVal blDayData As Boolean = False, Optional ByVal bytHeader As Byte = &HA4)
         Dim mmhRec As New OtherHistory     ' Variable for extracting/storing data
@@ -197,7 +197,7 @@ Module HistoryFile
         'Skip past any blank entriesm so we can calculate next hour properly
         Dim lngStart As ULong = lngOffset
         ' Save current offset
-        If bytes(lngStart) = &HFF Then lngStart += mmhRec.PackedLength
+        If bytes(lngStart) = &HFF Then lngOffset += mmhRec.PackedLength
 
         'Process the data chucks   
         While lngOffset < lngStart + (lngBlockSize - mmhRec.PackedLength)

@@ -197,7 +197,7 @@ Partial Class MonthEdit
         '
         Me.DemandChargeTimeDataGridViewTextBoxColumn.DataPropertyName = "DemandChargeTime"
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
-        DataGridViewCellStyle7.Format = "MM/dd/yyyy hh:mm"
+        DataGridViewCellStyle7.Format = "MM/dd/yyyy hh:mm tt"
         Me.DemandChargeTimeDataGridViewTextBoxColumn.DefaultCellStyle = DataGridViewCellStyle7
         Me.DemandChargeTimeDataGridViewTextBoxColumn.FillWeight = 140.0!
         Me.DemandChargeTimeDataGridViewTextBoxColumn.HeaderText = "Demand Time"

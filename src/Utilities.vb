@@ -274,9 +274,8 @@ Module Utilities
             ' ReadRegistry catches its own exceptions, so this handler only sees failures raised
             ' in this function.
             If MsgBox("Unexpected Error reading stored ECC data from the Registry. Do you wish to download the setup data from the ECC?", MsgBoxStyle.OkCancel, "Bad Registry Data") = MsgBoxResult.Ok Then
-                ' The function value was set True on entry, so leaving here after the dialog still
-                ' returns True.
-                If FormRegistry.ShowDialog() <> DialogResult.OK Then Exit Function
+                ' A dialog closed without saving leaves no settings, so the start stops.
+                If FormRegistry.ShowDialog() <> DialogResult.OK Then Return False
             Else
                 MsgBox("Unable to recover from Error: " & ex.Message, MsgBoxStyle.Critical, "Unrecovered Registry Read Error")
                 Return False
@@ -399,8 +398,13 @@ Module Utilities
                         intDupCount += 1
                     Else
                         ' The view is sorted, so equal timestamps are adjacent. Checking only the
-                        ' previous entry is enough to record each duplicated timestamp once.
-                        If datDupStart(intDupCount - 1) = dtLastTime Then Continue For
+                        ' previous entry is enough to record each duplicated timestamp once. The
+                        ' carried values still move on, since the last row visited is the one kept.
+                        If datDupStart(intDupCount - 1) = dtLastTime Then
+                            sngGapPower = View.Item("Power")
+                            sngGapCost = View.Item("Cost")
+                            Continue For
+                        End If
                         datDupStart(intDupCount) = dtLastTime       'Go to the next entry in the array
                         intDupCount += 1
                         ' Grows by five once the array is full, so the next write has room.
@@ -466,7 +470,8 @@ Module Utilities
         For Each dtTempSelect As Date In dtArray
             ' Unused array slots hold Nothing and are skipped.
             If dtTempSelect = Nothing Then Continue For
-            dv = New DataView(table, "TimeStamp = #" & dtTempSelect & "#", "ID ASC", DataViewRowState.CurrentRows)
+            ' A #date# filter is read in the invariant culture, whatever the user's date format.
+            dv = New DataView(table, "TimeStamp = #" & dtTempSelect.ToString(Globalization.CultureInfo.InvariantCulture) & "#", "ID ASC", DataViewRowState.CurrentRows)
             'examine to see if multiple records are the same or different
             '
             If (dv.Count = 2) AndAlso ((dv.Item(0).Item("Cost") = dv.Item(1).Item("Cost")) And (dv.Item(0).Item("Power") = dv.Item(1).Item("Power"))) Then

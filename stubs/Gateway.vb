@@ -8,6 +8,8 @@ Imports System.Net
 
 Public Class Gateway
     Private Const TIMEFORMAT As String = "yyyy-MM-dd HH:mm:ss"
+    ' The XML replies start with a declaration, as a device's replies do.
+    Private Const XMLDECLARATION As String = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf
     ' Records served by default for minute, hour, day and billing data; the last comes from the settings.
     Private ReadOnly intDepth() As Integer
     Private ReadOnly xeSettings As XElement
@@ -53,9 +55,9 @@ Public Class Gateway
             Try
                 Select Case ctxRequest.Request.Url.AbsolutePath
                     Case "/api/SystemSettings.xml"
-                        strBody = SystemSettings()
+                        strBody = XMLDECLARATION & SystemSettings()
                     Case "/api/Rate.xml"
-                        strBody = <Rate><MeterReadDate><%= xeSettings.<MeterReadDay>.Value %></MeterReadDate></Rate>.ToString()
+                        strBody = XMLDECLARATION & <Rate><MeterReadDate><%= xeSettings.<MeterReadDay>.Value %></MeterReadDate></Rate>.ToString()
                     Case "/history/export.csv"
                         strBody = Export(ctxRequest.Request.QueryString)
                 End Select
@@ -71,7 +73,7 @@ Public Class Gateway
     End Sub
 
     ''' <summary>
-    ''' The setup in the layout the program reads: the root's children, with no XML declaration.
+    ''' The setup in the layout the program reads: the root's children.
     ''' NumberMTU counts the MTUs in use, that is those whose ID is not "000000".
     ''' </summary>
     Private Function SystemSettings() As String

@@ -59,9 +59,10 @@ Public Class BackupAndArchiveTests
         ReDim bytBlock(&H2000 - 1)
         HistoryFile.AssembleHistoryData(bytBlock, &H2000UL, tblSpyderHour, &HA5)
         ' A blank run inside the block: the newer half of the records moves on to the next 4 KiB boundary.
+        ' Channel 2's block before it stays blank.
         Dim intHalf As Integer = 36 * 14
         Dim intSpyderBlock As Integer = &H128000 + 2 * &H2000
-        For intBlank As Integer = intSpyderBlock To intSpyderBlock + &H2000 - 1
+        For intBlank As Integer = intSpyderBlock - &H2000 To intSpyderBlock + &H2000 - 1
             bytFile(intBlank) = &HFF
         Next
         Array.Copy(bytBlock, 0, bytFile, intSpyderBlock, intHalf)
@@ -74,6 +75,7 @@ Public Class BackupAndArchiveTests
         Assert.Equal(Rows(tblBilling, strBilling), Rows(Parse(Of DataSet2.MTUBPeriodDataDataTable)(bytFile, &H60000UL, &H2000UL), strBilling))
         Assert.Equal(Rows(tblSpyderHour, "TimeStamp", "Power", "Cost"),
                      Rows(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, CULng(intSpyderBlock), &H2000UL, False, CByte(&HA5)), "TimeStamp", "Power", "Cost"))
+        Assert.Empty(Parse(Of DataSet2.DefaultDataDataTable)(bytFile, CULng(intSpyderBlock - &H2000), &H2000UL, False, CByte(&HA5)).Rows)
     End Sub
 
     <Fact>
@@ -111,6 +113,28 @@ Public Class BackupAndArchiveTests
         ArchiveFile.ReadArchive_dt(sr, tblHeld, strTag, True)
         Assert.Equal(tblBilling.Rows.Count, tblHeld.Rows.Count)
         Assert.Equal(1.5D, tblHeld.Select("TimeStamp = #" & drNewest.TimeStamp.ToString("MM/dd/yyyy") & "#")(0)("Cost"))
+
+        ' Where daylight saving time ends, the hour repeated on the local clock reads back as two hours.
+        Dim strTZ As String = Environment.GetEnvironmentVariable("TZ")
+        Environment.SetEnvironmentVariable("TZ", "America/New_York")
+        TimeZoneInfo.ClearCachedData()
+        Try
+            Dim tblDST As New DataSet2.DefaultDataDataTable
+            For intHour As Integer = 4 To 7
+                tblDST.Rows.Add(Nothing, New DateTime(2026, 11, 1, intHour, 0, 0, DateTimeKind.Utc), intHour, 0.1D)
+            Next
+            msArchive = New MemoryStream
+            sw = New StreamWriter(msArchive)
+            ArchiveFile.Write_Archive_dt(sw, tblDST, "[MH1]")
+            sw.Flush()
+            sr = New StreamReader(New MemoryStream(msArchive.ToArray()))
+            sr.ReadLine()
+            ArchiveFile.ReadArchive_dt(sr, tblHourIn, strTag)
+            Assert.Equal(Rows(tblDST, "TimeStamp", "Power"), Rows(tblHourIn, "TimeStamp", "Power"))
+        Finally
+            Environment.SetEnvironmentVariable("TZ", strTZ)
+            TimeZoneInfo.ClearCachedData()
+        End Try
     End Sub
 
     <Fact>

@@ -25,6 +25,30 @@ Public Class DataCheckAndEditTests
         Return tblNew
     End Function
 
+    ''' <summary>
+    ''' Gives each billing period charges and a demand time in the afternoon (15:00 UTC).
+    ''' </summary>
+    Private Shared Function WithCharges(ByVal tbl As DataSet2.MTUBPeriodDataDataTable) As DataSet2.MTUBPeriodDataDataTable
+        For Each dr As DataRow In tbl.Rows
+            dr("MinCharge") = 10D : dr("FixedCharge") = 9.25D : dr("DemandCharge") = 1D : dr("DemandChargePPA") = 2.0F
+            dr("DemandChargeTime") = dr("TimeStamp").AddHours(5) : dr("DemandChargeTOU") = 1
+        Next
+        Return tbl
+    End Function
+
+    ''' <summary>
+    ''' Runs a step under a day-first date format, as on a machine set to British English.
+    ''' </summary>
+    Private Shared Sub DayFirst(ByVal actStep As Action)
+        Dim ciWas As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            actStep()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciWas
+        End Try
+    End Sub
+
     Private Shared Function Powers(ByVal tbl As DataTable) As Single()
         Return New DataView(tbl, "", "TimeStamp, ID", DataViewRowState.CurrentRows).Cast(Of DataRowView).Select(Function(drv) CSng(drv("Power"))).ToArray()
     End Function
@@ -33,7 +57,7 @@ Public Class DataCheckAndEditTests
         CheckDefaultsSet = True
         DupDeleteDefault = enDup
         GapFillDefault = enGap
-        Assert.True(Utilities.Data_Clean(tbl, dura))
+        DayFirst(Sub() Assert.True(Utilities.Data_Clean(tbl, dura)))
     End Sub
 
     <Theory>
@@ -68,11 +92,7 @@ Public Class DataCheckAndEditTests
 
     <Fact>
     Public Sub BillingFillersStepByMonthWithBlankCharges()
-        Dim tbl = Table(Of DataSet2.MTUBPeriodDataDataTable)("m", "MTU 1 (Main) Billing Period data")
-        For Each dr As DataRow In tbl.Rows
-            dr("MinCharge") = 10D : dr("FixedCharge") = 9.25D : dr("DemandCharge") = 1D : dr("DemandChargePPA") = 2.0F
-            dr("DemandChargeTime") = dr("TimeStamp") : dr("DemandChargeTOU") = 1
-        Next
+        Dim tbl = WithCharges(Table(Of DataSet2.MTUBPeriodDataDataTable)("m", "MTU 1 (Main) Billing Period data"))
         Clean(tbl, dataDuration.month, DupDeleteSetting.LaterValues, GapFillSetting.PreviousValue)
         Dim drFillers = tbl.Select("", "TimeStamp").Skip(2).Take(2).Cast(Of DataSet2.MTUBPeriodDataRow).ToArray()
         Assert.Equal({dtStart.AddMonths(2), dtStart.AddMonths(3)}, drFillers.Select(Function(dr) dr.TimeStamp))
@@ -125,9 +145,65 @@ Public Class DataCheckAndEditTests
                 .decDemandCharge = 3D, .sngDemandChargePPA = 1.5F, .dtDemandChargeTime = drPeriod.TimeStamp.AddDays(3), .bytDemandChargeTOU = 2}
             GetType(Form1).GetField("MTU_NewMData", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmMain, New NewMonthHistory() {queued})
             GetType(Form1).GetField("intNewMData", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmMain, 1)
-            frmMain.Dataset_Update_dt(tblBilling)
+            DayFirst(Sub() frmMain.Dataset_Update_dt(tblBilling))
         End Using
         Assert.Equal(New Object() {150D, 12D, 9.25D, 3D, 1.5F, dtStart.AddDays(3), CByte(2)},
                      New Object() {drPeriod.Cost, drPeriod.MinCharge, drPeriod.FixedCharge, drPeriod.DemandCharge, drPeriod.DemandChargePPA, drPeriod.DemandChargeTime, drPeriod.DemandChargeTOU})
+    End Sub
+
+    <Fact>
+    Public Sub BillingCostIsEditedInTheDialogOfItsPeriod()
+        tblMTU_MData(0) = WithCharges(Table(Of DataSet2.MTUBPeriodDataDataTable)("m", "MTU 1 (Main) Billing Period data"))
+        tblMTU_DData(0) = New DataSet2.DefaultDataDataTable
+        tblMTU_HData(0) = New DataSet2.DefaultDataDataTable
+        Dim strDemandTime As String = Nothing
+        Dim intColumns As New List(Of Integer)
+        Using frmMain As New Form1, tmrDialog As New Windows.Forms.Timer With {.Interval = 50}
+            Dim miDoubleClick As MethodInfo = GetType(Form1).GetMethod("MV_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+            GetType(Form1).GetMethod("Load_Dataviews_dt", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {0, False})
+            ' A double-click on the column header opens no dialog.
+            miDoubleClick.Invoke(frmMain, {New Windows.Forms.DataGridViewCellEventArgs(2, -1), frmMain.MonthView})
+
+            ' The dialog moves along its row with the arrow keys, then saves a new cost.
+            AddHandler tmrDialog.Tick,
+                Sub()
+                    For Each frmEdit As MonthEdit In Windows.Forms.Application.OpenForms.OfType(Of MonthEdit).ToArray()
+                        tmrDialog.Stop()
+                        strDemandTime = frmEdit.MyDataGridView1.Rows(0).Cells("DemandChargeTimeDataGridViewTextBoxColumn").FormattedValue
+                        Dim miKeyUp As MethodInfo = GetType(MonthEdit).GetMethod("MyDataGridView1_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
+                        frmEdit.MyDataGridView1.CurrentCell = frmEdit.MyDataGridView1(4, 0)
+                        For Each keyArrow In {Windows.Forms.Keys.Right, Windows.Forms.Keys.Left, Windows.Forms.Keys.Left}
+                            miKeyUp.Invoke(frmEdit, {frmEdit.MyDataGridView1, New Windows.Forms.KeyEventArgs(keyArrow)})
+                            intColumns.Add(frmEdit.MyDataGridView1.CurrentCell.ColumnIndex)
+                        Next
+                        frmEdit.tblEdit.Rows(0)("Cost") = 150D
+                        frmEdit.btnSave.PerformClick()
+                    Next
+                End Sub
+            tmrDialog.Start()
+            frmMain.MonthView.CurrentCell = frmMain.MonthView(2, 0)
+            DayFirst(Sub() miDoubleClick.Invoke(frmMain, {New Windows.Forms.DataGridViewCellEventArgs(2, 0), frmMain.MonthView}))
+
+            Dim queued() As NewMonthHistory = GetType(Form1).GetField("MTU_NewMData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmMain)
+            Assert.Equal(dtStart.AddMonths(4), queued(0).dtTime)
+            Assert.Equal(150.0F, queued(0).sngCost)
+            Assert.Equal(150D, frmMain.MonthView(2, 0).Value)
+        End Using
+        Assert.Equal({5, 4, 3}, intColumns)
+        Assert.EndsWith("PM", strDemandTime, StringComparison.OrdinalIgnoreCase)
+    End Sub
+
+    <Fact>
+    Public Sub CheckDialogOpensOnTheSavedOrRecommendedOptions()
+        CheckDefaultsSet = True
+        DupDeleteDefault = DupDeleteSetting.LaterValues
+        GapFillDefault = GapFillSetting.Zero
+        For Each intExpected As Integer() In {New Integer() {2, 5}, New Integer() {1, 3}}
+            Using frmCheck As New SetCheckDefaults
+                frmCheck.Show()
+                Assert.Equal(intExpected, {frmCheck.lbxDup.SelectedValue, frmCheck.lbxMissing.SelectedValue})
+            End Using
+            CheckDefaultsSet = False
+        Next
     End Sub
 End Class

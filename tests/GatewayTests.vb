@@ -79,6 +79,13 @@ Public Class GatewayTests
                    Sub(dr) Assert.Equal({15D, 10D, 9.25D}, {dr.TimeStamp.Day, dr.MinCharge, dr.FixedCharge}))
         Assert.All(tblSpyderMonth.Rows.Cast(Of DataSet2.DefaultDataRow), Sub(dr) Assert.Equal(15, dr.TimeStamp.Day))
         Assert.True(tblBilling.Rows.Cast(Of DataSet2.MTUBPeriodDataRow).All(Function(dr) dr.Power > 0 And dr.Cost > 0 And dr.DemandCharge > 0))
+
+        ' A read day of 31 dates the periods of shorter months on their last day.
+        MeterReadDay = 31
+        GateWay.Gateway_Get_dt(tblBilling, 1, 0)
+        GateWay.Gateway_Get_dt(tblSpyderMonth, 26, True, 0, dataDuration.month)
+        Assert.All(tblBilling.Rows.Cast(Of DataRow).Concat(tblSpyderMonth.Rows.Cast(Of DataRow)),
+                   Sub(dr) Assert.Equal(Date.DaysInMonth(dr("TimeStamp").Year, dr("TimeStamp").Month), dr("TimeStamp").Day))
     End Sub
 
     <Fact>
