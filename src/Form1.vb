@@ -39,15 +39,15 @@ Public Class Form1
         Dim splMe As New frmSplash
 
         'Now associate the .chm file with the Help.Provider object
-        If Dir("TEDHistoryEditor.chm") = "TEDHistoryEditor.chm" Then
-            HelpProvider1.HelpNamespace = "TEDHistoryEditor.chm"
+        If Dir(HELPFILE) = HELPFILE Then
+            HelpProvider1.HelpNamespace = HELPFILE
         End If
 
         'Show the Splash-screen while loading the data
         splMe.Visible = True
 
         'Initialise TEDECCAddress
-        intResult = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor", "Address", strAddress)
+        intResult = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, REGISTRYSUBKEY, "Address", strAddress)
 
         'Check if TEDECCAddress is present and valid
         If intResult <> 0 Then
@@ -795,7 +795,7 @@ Public Class Form1
 
         'Default values
         intNewCount = 0
-        intLastItem = 2147483647   'Maximum integer value
+        intLastItem = Integer.MaxValue
 
         'Check history data type and name of table
         If InStr(table.TableName, "MTU", CompareMethod.Binary) > 0 And InStr(table.TableName, "Billing", CompareMethod.Binary) > 0 Then

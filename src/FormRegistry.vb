@@ -28,8 +28,8 @@ Public Class FormRegistry
 
         ' Dir returns the name only when the file exists in the current directory. Otherwise the
         ' designer's absolute help path stays in use.
-        If Dir("TEDHistoryEditor.chm") = "TEDHistoryEditor.chm" Then
-            HelpProvider1.HelpNamespace = "TEDHistoryEditor.chm"
+        If Dir(HELPFILE) = HELPFILE Then
+            HelpProvider1.HelpNamespace = HELPFILE
         End If
 
         Prepare_Tooltips()          ' Set up variables to hold ToolTip defaults for each Textbox
@@ -351,7 +351,7 @@ Public Class FormRegistry
         ' First set Registry values then Globals values
 
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor", "Address", tbxAddress.Text, True)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY, "Address", tbxAddress.Text, True)
         TEDECCAddress = tbxAddress.Text
 
 
@@ -359,23 +359,23 @@ Public Class FormRegistry
 
         MTUCount = intMTUCount    ' save number of MTUs to Registry AND Globals
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "Count", MTUCount, True)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "Count", MTUCount, True)
 
         'Save MTU Config (Net only etc) to Registry AND Globals
 
         MTUConfig = intMTUConfig
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "Config", MTUConfig, False)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "Config", MTUConfig, False)
 
         ' Reset Spyders key in Registry
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", Nothing, 0, True)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", Nothing, 0, True)
 
         ' Save Monthly Read date
 
         MeterReadDay = CInt(tbxMeterRead.Text)  ' Save Read date to Global too
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor", "MeterReadDay", MeterReadDay, True)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY, "MeterReadDay", MeterReadDay, True)
 
 
         ' Check each MTU entry - add to Registry and update globals
@@ -393,9 +393,9 @@ Public Class FormRegistry
 
                 ' save name and type to Registry
 
-                WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & i.ToString, strMTUNames(i - 1), False)
+                WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & i.ToString, strMTUNames(i - 1), False)
                 MTUTypes(i - 1) = intMTUTypes(i - 1)       ' save MTU type to Globals...
-                WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & i.ToString & "Type", intMTUTypes(i - 1), False)
+                WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & i.ToString & "Type", intMTUTypes(i - 1), False)
 
             Else
 
@@ -406,8 +406,8 @@ Public Class FormRegistry
                 MTUTypes(i - 1) = 0
                 ' Values for disabled MTUs are deleted so stale names and types from an earlier
                 ' setup don't remain.
-                DeleteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & i.ToString)
-                DeleteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & i.ToString & "Type")
+                DeleteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & i.ToString)
+                DeleteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & i.ToString & "Type")
 
 
             End If
@@ -429,7 +429,7 @@ Public Class FormRegistry
 
                 ' save name to Registry
 
-                WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Spyder" & i.ToString, strSPNames(i - 1), False)
+                WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", "Spyder" & i.ToString, strSPNames(i - 1), False)
 
             Else
 
@@ -439,14 +439,14 @@ Public Class FormRegistry
                 SpChannelNames(i - 1) = Nothing                     ' Force empty name to clear in Globals
 
                 ' Disabled channels are removed so names from an earlier setup don't remain.
-                DeleteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Spyder" & i.ToString)
+                DeleteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", "Spyder" & i.ToString)
 
             End If
         Next
 
         '  Save number of actual Spyders in use 
 
-        WriteRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Count", SpyderCount, False)
+        WriteRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", "Count", SpyderCount, False)
 
         ' Set here, not on the button, so that the dialog stays open when there is nothing to save.
         DialogResult = Windows.Forms.DialogResult.OK

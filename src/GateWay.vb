@@ -275,13 +275,13 @@ Module GateWay
         Else
             Select Case tdDuration
                 Case dataDuration.month
-                    strAddress = strAddress & "export.csv?T=5"
+                    strAddress = strAddress & MONTHDATA
                 Case dataDuration.day
-                    strAddress = strAddress & "export.csv?T=4"
+                    strAddress = strAddress & DAYDATA
                 Case dataDuration.hour
-                    strAddress = strAddress & "export.csv?T=3"
+                    strAddress = strAddress & HRDATA
                 Case dataDuration.minute
-                    strAddress = strAddress & "export.csv?T=2"
+                    strAddress = strAddress & MINDATA
                 Case Else
                     Throw New ApplicationException("Unhandled duration in TED_FileName")
             End Select

@@ -3,8 +3,8 @@ Public Class MonthEdit
     Private Sub MonthEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Dir searches the current directory; when the help file is absent there, the help path
         ' set in the designer stays in use.
-        If Dir("TEDHistoryEditor.chm") = "TEDHistoryEditor.chm" Then
-            HelpProvider1.HelpNamespace = "TEDHistoryEditor.chm"
+        If Dir(HELPFILE) = HELPFILE Then
+            HelpProvider1.HelpNamespace = HELPFILE
         End If
         ' Replaces the designer's binding source with tblEdit, so callers must fill tblEdit before
         ' showing the form. This raises DataSourceChanged, which resizes the grid.

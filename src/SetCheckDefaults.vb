@@ -50,16 +50,16 @@ Public Class SetCheckDefaults
     ''' </summary>
     Private Sub Load_Listboxes()
         ' Initialise listboxes
-        lbiDups(0) = New Globals.ListBoxItem(0, "Do Nothing")
-        lbiDups(1) = New Globals.ListBoxItem(1, "Keep last recorded version")
-        lbiDups(2) = New Globals.ListBoxItem(2, "Keep first recorded version")
-        lbiDups(3) = New Globals.ListBoxItem(3, "Display all values and prompt for decision")
-        lbiMissing(0) = New Globals.ListBoxItem(0, "Do Nothing")
-        lbiMissing(1) = New Globals.ListBoxItem(1, "Use values from last valid record")
-        lbiMissing(2) = New Globals.ListBoxItem(2, "Use values from next valid record")
-        lbiMissing(3) = New Globals.ListBoxItem(3, "Use average of values from adjacent valid records")
-        lbiMissing(4) = New Globals.ListBoxItem(4, "Specify values below")
-        lbiMissing(5) = New Globals.ListBoxItem(5, "Fill with Zeros")
+        lbiDups(0) = New Globals.ListBoxItem(DupDeleteSetting.None, "Do Nothing")
+        lbiDups(1) = New Globals.ListBoxItem(DupDeleteSetting.EarlyValues, "Keep last recorded version")
+        lbiDups(2) = New Globals.ListBoxItem(DupDeleteSetting.LaterValues, "Keep first recorded version")
+        lbiDups(3) = New Globals.ListBoxItem(DupDeleteSetting.Ask, "Display all values and prompt for decision")
+        lbiMissing(0) = New Globals.ListBoxItem(GapFillSetting.None, "Do Nothing")
+        lbiMissing(1) = New Globals.ListBoxItem(GapFillSetting.PreviousValue, "Use values from last valid record")
+        lbiMissing(2) = New Globals.ListBoxItem(GapFillSetting.NextValue, "Use values from next valid record")
+        lbiMissing(3) = New Globals.ListBoxItem(GapFillSetting.AvgValue, "Use average of values from adjacent valid records")
+        lbiMissing(4) = New Globals.ListBoxItem(GapFillSetting.Specify, "Specify values below")
+        lbiMissing(5) = New Globals.ListBoxItem(GapFillSetting.Zero, "Fill with Zeros")
         ' Name and Value are properties of ListBoxItem, so SelectedValue returns the number that
         ' is compared with GapFillSetting.
         lbxDup.DataSource = lbiDups

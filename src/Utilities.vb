@@ -250,22 +250,22 @@ Module Utilities
         Get_RegistryData = True
         Try
             ' Return codes are not checked, so a missing setting is written back as Nothing.
-            ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "Count", MTUCount)
-            ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "Config", MTUConfig)
-            ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor", "MeterReadDay", MeterReadDay)
-            ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Count", SpyderCount)
+            ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "Count", MTUCount)
+            ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "Config", MTUConfig)
+            ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY, "MeterReadDay", MeterReadDay)
+            ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", "Count", SpyderCount)
             ' Registry names MTU1 to MTU4 map to indexes 0 to 3. The enabled flags are only ever
             ' set True, so a later call never clears them.
             For intCount = 1 To 4
-                If ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & intCount.ToString, strMTUName) = 0 Then
+                If ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & intCount.ToString, strMTUName) = 0 Then
                     MTUEnabled(intCount - 1) = True
                     MTUNames(intCount - 1) = strMTUName
-                    ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\MTUs", "MTU" & intCount.ToString & "Type", MTUTypes(intCount - 1))
+                    ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\MTUs", "MTU" & intCount.ToString & "Type", MTUTypes(intCount - 1))
                 End If
             Next
             ' Spyder1 to Spyder32 map to indexes 0 to 31.
             For intCount = 1 To 32
-                If ReadRegistry(Registry.CurrentUser, "Software\Eltazo Data\TEDHistoryEditor\Spyders", "Spyder" & intCount.ToString, strMTUName) = 0 Then
+                If ReadRegistry(Registry.CurrentUser, REGISTRYSUBKEY & "\Spyders", "Spyder" & intCount.ToString, strMTUName) = 0 Then
                     SpChannelEnabled(intCount - 1) = True
                     SpChannelNames(intCount - 1) = strMTUName
                 End If
