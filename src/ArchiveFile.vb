@@ -55,7 +55,6 @@ Module ArchiveFile
 
         ' When appending, existing rows stay and new rows are added after them.
         If Not blAppend Then
-            intLoop = 0
             If table Is Nothing Then
                 table = New DataSet2.DefaultDataDataTable
             Else
@@ -127,7 +126,6 @@ Module ArchiveFile
         Dim intLoop As Integer
 
         If Not blAppend Then
-            intLoop = 0
             If table Is Nothing Then
                 table = New DataSet2.MTUBPeriodDataDataTable
             Else

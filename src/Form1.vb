@@ -35,7 +35,6 @@ Public Class Form1
         Dim intCount As Integer
         Dim strAddress As String = Nothing
         Dim intResult As Integer
-        Dim regLoad As New FormRegistry
         Dim splMe As New frmSplash
 
         'Now associate the .chm file with the Help.Provider object
@@ -220,8 +219,6 @@ Public Class Form1
         Dim blComplete As Boolean
         Dim intMTU As Integer
         Dim intSpyder As Integer
-        Dim blError As Boolean
-        Dim strInputBuffer As String = ""
 
         ' AskCheck is raised only for backup file and gateway loads, so archive data are not
         ' offered the timestamp check.
@@ -649,7 +646,6 @@ Public Class Form1
     ''' list is enabled.
     ''' </summary>
     Private Sub btnLoadHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadHistory.Click
-        Dim intChan As Integer
         Dim intLoop As Integer
         If blViewDirty Then
             If MsgBox("Keep changes made to data in current view?", MsgBoxStyle.YesNo, "Keep Changes") = MsgBoxResult.Yes Then
@@ -791,7 +787,6 @@ Public Class Form1
         Dim dtRow As DataSet2.HistoryDataRow
         Dim drMTU As System.Data.DataRow
         Dim blBillingPeriod As Boolean
-        Dim strName As String
 
         'Default values
         intNewCount = 0
@@ -1238,7 +1233,6 @@ Archive_Data_Inconsistent:
     End Sub
 
     Private Sub btnHxFileRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHxFileRead.Click
-        Dim intRow As Integer
         ' AutoReviewDone counts as an unsaved change, since the review may have altered the data.
         If blViewDirty Or blHistoryChanged Or AutoReviewDone Then
             If Not MsgBox("You (or the Application's data checking code) have made changes to the currently loaded data, and you have not saved them. These changes will be lost if you load a different file without saving these data first. Are you sure?", MsgBoxStyle.YesNo, "Unsaved Data") = MsgBoxResult.Yes Then Exit Sub
@@ -1304,13 +1298,11 @@ Archive_Data_Inconsistent:
     ''' </summary>
     Private Sub MV_DoubleClick(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs, ByVal view As DataGridView)
         Dim MonthlyBill As New MonthEdit
-        Dim frDataRow() As DataSet2.MTUBPeriodDataRow
         Dim drMTU() As DataSet2.MTUBPeriodDataRow
         Dim drNewMTU As DataSet2.MTUBPeriodDataRow
         Dim dtStartPeriod As DateTime
         Dim intChangeRow As Integer
         Dim blEditFound As Boolean
-        Dim result As DialogResult
         If blCurrIsSpyder Then Exit Sub
         'See if we need to do anything
         If e.ColumnIndex = 2 And e.RowIndex >= 0 Then
@@ -1350,7 +1342,7 @@ Archive_Data_Inconsistent:
             MonthlyBill.tblEdit.Rows.Add(drNewMTU)
             MonthlyBill.tblEdit.AcceptChanges()
             'Now show the dialogue, allowing cost to be changed
-            result = MonthlyBill.ShowDialog
+            MonthlyBill.ShowDialog()
             If MonthlyBill.DialogResult = DialogResult.OK Then
                 drNewMTU = MonthlyBill.tblEdit.Rows(0)
                 'Copy the new data back

@@ -150,7 +150,7 @@ Public Class FormRegistry
                                             Else
                                                 blSPEnabled(counter) = True
                                             End If
-                                            counter += +1
+                                            counter += 1
                                         End If
                                     Next
                                 End If
@@ -422,7 +422,7 @@ Public Class FormRegistry
             If blSPEnabled(i - 1) Then
 
                 ' This counts enabled groups, not physical Spyder units.
-                SpyderCount += +1
+                SpyderCount += 1
                 SpChannelEnabled(i - 1) = True
 
                 SpChannelNames(i - 1) = strSPNames(i - 1)       ' save Name value to Globals

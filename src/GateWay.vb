@@ -11,9 +11,6 @@ Module GateWay
         ' from earlier calls never remain.
         Dim sRead As String = Nothing
         Dim strName(1) As String
-        Dim fields(1) As String
-        Dim intSuccess As Integer
-        Dim intMTUnum As Integer
         Dim intPass As Integer
         Dim row As DataSet2.DefaultDataRow
         Dim blTimeout As Boolean
@@ -26,7 +23,6 @@ Module GateWay
         'Define temp table
         If table Is Nothing Then table = New DataSet2.DefaultDataDataTable Else table.Clear()
 
-        intMTUnum = intChannelNumber
         ' strTitle only appears in the retry prompt; minute data gets no suffix because the Select
         ' below has no minute case.
         If IsSpyder Then strTitle = "Spyder Channel # " & intChannelNumber Else strTitle = "MTU # " & intChannelNumber
@@ -40,7 +36,7 @@ Module GateWay
             Case dataDuration.month
                 strTitle = strTitle & " (Months)"
         End Select
-        strFilename = TED_FileName(dura, intMTUnum, intSamples, , IsSpyder)
+        strFilename = TED_FileName(dura, intChannelNumber, intSamples, , IsSpyder)
 
         ' Each failure raises intPass. After the fourth failed attempt the exception is rethrown
         ' without a prompt, so there are at most four downloads and three prompts.
@@ -74,9 +70,6 @@ Module GateWay
         ' below skips it.
         strName = sRead.Split(vbLf)
         client = Nothing
-
-        'Parse the saved data file
-        intSuccess = strName.Count
 
         'Parse the csv lines into the table
         For intPass = 0 To strName.Count - 1
@@ -114,9 +107,6 @@ Module GateWay
     Friend Sub Gateway_Get_dt(ByRef table As DataSet2.MTUMinuteDataDataTable, ByRef intChannelNumber As Integer, Optional ByVal intSamples As Integer = 0)
         Dim sRead As String = Nothing
         Dim strName(1) As String
-        Dim fields(1) As String
-        Dim intSuccess As Integer
-        Dim intMTUnum As Integer
         Dim intPass As Integer
         Dim row As DataSet2.MTUMinuteDataRow
         Dim blTimeout As Boolean
@@ -129,11 +119,10 @@ Module GateWay
         'Define new table
         If table Is Nothing Then table = New DataSet2.MTUMinuteDataDataTable Else table.Clear()
 
-        intMTUnum = intChannelNumber
         strTitle = "MTU # " & intChannelNumber & " (Minute Data)"
 
         'Get the url
-        strFilename = TED_FileName(dataDuration.minute, intMTUnum, intSamples)
+        strFilename = TED_FileName(dataDuration.minute, intChannelNumber, intSamples)
 
         intPass = 0
         Do
@@ -158,7 +147,6 @@ Module GateWay
         'Parse the saved data file
         client = Nothing
         strName = sRead.Split(vbLf)
-        intSuccess = strName.Count
         'Parse the csv lines into the temp table
         For intPass = 0 To strName.Count - 1
             If strName(intPass).Length > 0 And (Not strName(intPass).StartsWith("Spy") And Not strName(intPass).StartsWith("MTU")) Then
@@ -179,9 +167,6 @@ Module GateWay
     Friend Sub Gateway_Get_dt(ByRef table As DataSet2.MTUBPeriodDataDataTable, ByRef intChannelNumber As Integer, Optional ByVal intSamples As Integer = 0)
         Dim sRead As String = Nothing
         Dim strName(1) As String
-        Dim fields(1) As String
-        Dim intSuccess As Integer
-        Dim intMTUnum As Integer
         Dim intPass As Integer
         Dim row As DataSet2.MTUBPeriodDataRow
         Dim blTimeout As Boolean
@@ -195,11 +180,10 @@ Module GateWay
         'Define new temp table
         If table Is Nothing Then table = New DataSet2.MTUBPeriodDataDataTable Else table.Clear()
 
-        intMTUnum = intChannelNumber
         strTitle = "MTU # " & intChannelNumber & " (Months)"
 
         'Get the url
-        strFilename = TED_FileName(dataDuration.month, intMTUnum, intSamples)
+        strFilename = TED_FileName(dataDuration.month, intChannelNumber, intSamples)
 
         intPass = 0
         Do
@@ -223,7 +207,6 @@ Module GateWay
         client = Nothing
         'Parse the saved data file
         strName = sRead.Split(vbLf)
-        intSuccess = strName.Count
 
         'Parse the csv lines into the table
         For intPass = 0 To strName.Count - 1

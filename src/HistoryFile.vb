@@ -3,7 +3,6 @@ Module HistoryFile
     Friend Function Load_File_Data() As Boolean
         Dim strHistoryFile As String = Nothing
         Dim lngOffset As ULong = 0
-        Dim lngRetVal As ULong = 0
         ' for reading and writing to the file
 
         Dim fdlgFileName As New System.Windows.Forms.OpenFileDialog()
@@ -91,8 +90,6 @@ Module HistoryFile
     ''' </summary>
     Private Sub ParseHistoryData(ByRef bytes() As Byte, ByVal lngOffset As ULong, ByVal lngBlockSize As ULong, ByRef table As DataSet2.MTUMinuteDataDataTable)
 
-        Dim intCheckSumRem As ULong = 0
-        ' For comparing the result
         Dim mmhRec As New MTUMinHistory     ' Variable for extracting/storing data
 
         If table Is Nothing Then
@@ -129,8 +126,6 @@ Module HistoryFile
             objDSRow.Voltage = mmhRec.Voltage / 10.0F    ' Convert from decivolts to volts
             objDSRow.PF = mmhRec.PF
 
-            objDSRow.IsVoltageNull()
-
             table.Rows.Add(objDSRow)
 
             lngOffset += mmhRec.PackedLength
@@ -149,7 +144,7 @@ Module HistoryFile
     Friend Sub Read_HistoryEntry(ByRef mmh As MTUMinHistory, ByRef bytes() As Byte, ByVal Offset As ULong)
         Dim intCheckSumRem As UShort = 0
         'Check for blank entry
-        If (bytes(Offset) And &HFF) = &HFF Then
+        If bytes(Offset) = &HFF Then
             mmh.Header = &HFF
             Exit Sub
         End If
@@ -185,8 +180,6 @@ Module HistoryFile
     ''' </summary>
     Private Sub ParseHistoryData(ByRef bytes() As Byte, ByVal lngOffset As ULong, ByVal lngBlockSize As ULong, ByRef table As DataSet2.DefaultDataDataTable, Optional ByVal blDayData As Boolean = False, Optional ByVal bytHeader As Byte = &HA4)
         Dim mmhRec As New OtherHistory     ' Variable for extracting/storing data
-        Dim intCheckSumRem As ULong = 0
-        ' For comparing the result
 
         If table Is Nothing Then
             table = New DataSet2.DefaultDataDataTable
@@ -241,7 +234,7 @@ Module HistoryFile
     Friend Sub Read_HistoryEntry(ByRef mmh As OtherHistory, ByRef bytes() As Byte, ByVal Offset As ULong, ByVal bytHeader As Byte)
         Dim intCheckSumRem As UShort = 0
         'Check for blank entry
-        If (bytes(Offset) And &HFF) = &HFF Then
+        If bytes(Offset) = &HFF Then
             mmh.Header = &HFF
             Exit Sub
         End If
@@ -329,7 +322,7 @@ Module HistoryFile
     Friend Sub Read_HistoryEntry(ByRef mmh As MTUMonthHistory, ByRef bytes() As Byte, ByVal Offset As ULong)
         Dim intCheckSumRem As UShort = 0
         'Check for blank entry
-        If (bytes(Offset) And &HFF) = &HFF Then
+        If bytes(Offset) = &HFF Then
             mmh.Header = &HFF
             Exit Sub
         End If
@@ -501,7 +494,6 @@ Module HistoryFile
             intTemp = 0
         End If
 
-        lngOffset = 0
         lngOffset = 0
         For Each dtrvThis As DataRowView In dtvHistory
             If intTemp > 0 Then

@@ -163,9 +163,8 @@ Module Utilities
     End Sub
     Friend Function UnixTime2Date(ByVal lngSeconds As ULong) As Date
         Dim dtUnixStart As DateTime = New DateTime(1970, 1, 1, 0, 0, 0)
-        Dim dtUnixTime As DateTime = dtUnixStart
         ' For example, 86400 seconds gives midnight UTC on the day after the epoch.
-        Dim dtResult As DateTime = dtUnixTime.AddSeconds(lngSeconds)
+        Dim dtResult As DateTime = dtUnixStart.AddSeconds(lngSeconds)
         Return DateTime.SpecifyKind(dtResult, DateTimeKind.Utc)
     End Function
     Friend Function Date2UnixTime(ByVal dtDate As Date) As ULong
@@ -559,7 +558,7 @@ Module Utilities
             If GapItem.LastValidRecord = Nothing Then Continue For
             Select Case enGapfill
                 Case GapFillSetting.Zero
-                    sngReplacePower = CSng(0.0)
+                    sngReplacePower = 0.0
                     sngReplacePrice = 0.0
                 Case GapFillSetting.PreviousValue
                     sngReplacePower = GapItem.LastPower
