@@ -739,29 +739,29 @@ Public Class Form1
     ''' intRowChanged numbering.
     ''' </summary>
     Public Sub Update_HistoryData_dt(ByVal intView As Integer)
-        Dim tblPower As DataTable
+        Dim tblMPower As DataTable
         Dim tblDPower As DataTable
         Dim tblHPower As DataTable
 
         If blCurrIsSpyder Then
             tblHPower = tblSP_HData(intCurrChannel)
             tblDPower = tblSP_DData(intCurrChannel)
-            tblPower = tblSP_MData(intCurrChannel)
+            tblMPower = tblSP_MData(intCurrChannel)
         Else
             tblHPower = tblMTU_HData(intCurrChannel)
             tblDPower = tblMTU_DData(intCurrChannel)
-            tblPower = tblMTU_MData(intCurrChannel)
+            tblMPower = tblMTU_MData(intCurrChannel)
         End If
         'Copy changed Billing Period data to table before the views are merged into it
         If intView <= 1 And Not blCurrIsSpyder Then
-            Dataset_Update_dt(tblPower)
+            Dataset_Update_dt(tblMPower)
         End If
 
         Select Case intView
             Case 0
-                Dataset_Update_dt(dtMonths, tblPower, intRowChanged(intView))
+                Dataset_Update_dt(dtMonths, tblMPower, intRowChanged(intView))
             Case 1
-                Dataset_Update_dt(dtMonths2, tblPower, intRowChanged(intView))
+                Dataset_Update_dt(dtMonths2, tblMPower, intRowChanged(intView))
             Case 2
                 Dataset_Update_dt(dtDays, tblDPower, intRowChanged(intView))
             Case 3

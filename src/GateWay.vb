@@ -10,7 +10,7 @@ Module GateWay
         ' is replaced by a new one the caller gets back, and an existing table is cleared, so rows
         ' from earlier calls never remain.
         Dim sRead As String = Nothing
-        Dim strName(1) As String
+        Dim strLines(1) As String
         Dim intPass As Integer
         Dim row As DataSet2.DefaultDataRow
         Dim blTimeout As Boolean
@@ -68,25 +68,25 @@ Module GateWay
         ' The loop only ends after a successful download, so sRead is set here. Splitting on line
         ' feed leaves an empty last element when the file ends with a newline; the length test
         ' below skips it.
-        strName = sRead.Split(vbLf)
+        strLines = sRead.Split(vbLf)
         client = Nothing
 
         'Parse the csv lines into the table
-        For intPass = 0 To strName.Count - 1
+        For intPass = 0 To strLines.Count - 1
             ' Skips empty lines and the header lines starting with Spy or MTU. A file with only
             ' headers leaves the table empty without error.
-            If strName(intPass).Length > 0 And (Not strName(intPass).StartsWith("Spy") And Not strName(intPass).StartsWith("MTU")) Then
+            If strLines(intPass).Length > 0 And (Not strLines(intPass).StartsWith("Spy") And Not strLines(intPass).StartsWith("MTU")) Then
                 row = table.NewDefaultDataRow
                 If dura = dataDuration.day Then
-                    Unpack_CSVData(strName(intPass), hist, True)
+                    Unpack_CSVData(strLines(intPass), hist, True)
                     row.TimeStamp = hist.dtTime
                 ElseIf dura = dataDuration.month Then
-                    Unpack_CSVData(strName(intPass), hist, True)
+                    Unpack_CSVData(strLines(intPass), hist, True)
                     ' Every monthly row is dated on MeterReadDay of its month, or on the month's
                     ' last day when it is shorter, for example June 30 for a read day of 31.
                     row.TimeStamp = DateTime.SpecifyKind(New DateTime(Year(hist.dtTime), Month(hist.dtTime), Math.Min(TEDHistoryEditor.MeterReadDay, Date.DaysInMonth(Year(hist.dtTime), Month(hist.dtTime)))), DateTimeKind.Utc)
                 Else
-                    Unpack_CSVData(strName(intPass), hist, False)
+                    Unpack_CSVData(strLines(intPass), hist, False)
                     ' Hour and minute rows keep the parsed time as is, unlike MTUMinuteData rows,
                     ' which are converted to UTC.
                     row.TimeStamp = hist.dtTime
@@ -106,7 +106,7 @@ Module GateWay
     'Gets MTU Min
     Friend Sub Gateway_Get_dt(ByRef table As DataSet2.MTUMinuteDataDataTable, ByRef intChannelNumber As Integer, Optional ByVal intSamples As Integer = 0)
         Dim sRead As String = Nothing
-        Dim strName(1) As String
+        Dim strLines(1) As String
         Dim intPass As Integer
         Dim row As DataSet2.MTUMinuteDataRow
         Dim blTimeout As Boolean
@@ -146,11 +146,11 @@ Module GateWay
 
         'Parse the saved data file
         client = Nothing
-        strName = sRead.Split(vbLf)
+        strLines = sRead.Split(vbLf)
         'Parse the csv lines into the temp table
-        For intPass = 0 To strName.Count - 1
-            If strName(intPass).Length > 0 And (Not strName(intPass).StartsWith("Spy") And Not strName(intPass).StartsWith("MTU")) Then
-                Unpack_CSVData(strName(intPass), histMin)
+        For intPass = 0 To strLines.Count - 1
+            If strLines(intPass).Length > 0 And (Not strLines(intPass).StartsWith("Spy") And Not strLines(intPass).StartsWith("MTU")) Then
+                Unpack_CSVData(strLines(intPass), histMin)
                 row = table.NewMTUMinuteDataRow
                 ' ToUniversalTime treats an unspecified or local time as local clock time and
                 ' shifts it; a value already marked UTC is returned unchanged.
@@ -166,7 +166,7 @@ Module GateWay
 
     Friend Sub Gateway_Get_dt(ByRef table As DataSet2.MTUBPeriodDataDataTable, ByRef intChannelNumber As Integer, Optional ByVal intSamples As Integer = 0)
         Dim sRead As String = Nothing
-        Dim strName(1) As String
+        Dim strLines(1) As String
         Dim intPass As Integer
         Dim row As DataSet2.MTUBPeriodDataRow
         Dim blTimeout As Boolean
@@ -206,12 +206,12 @@ Module GateWay
 
         client = Nothing
         'Parse the saved data file
-        strName = sRead.Split(vbLf)
+        strLines = sRead.Split(vbLf)
 
         'Parse the csv lines into the table
-        For intPass = 0 To strName.Count - 1
-            If strName(intPass).Length > 0 And (Not strName(intPass).StartsWith("Spy") And Not strName(intPass).StartsWith("MTU")) Then
-                Unpack_CSVData(strName(intPass), Hist)
+        For intPass = 0 To strLines.Count - 1
+            If strLines(intPass).Length > 0 And (Not strLines(intPass).StartsWith("Spy") And Not strLines(intPass).StartsWith("MTU")) Then
+                Unpack_CSVData(strLines(intPass), Hist)
                 row = table.NewMTUBPeriodDataRow
                 dt = Hist.dtTime
                 ' SpecifyKind only labels the value UTC and does not shift the clock time, so the

@@ -476,28 +476,28 @@ Module HistoryFile
         Fill_Buffer(bytes, lngBlockSize, &HFF)
         If table Is Nothing Then Exit Sub
 
-        Dim lngRecPerDay As UInteger
-        Dim intTemp As UInteger
+        Dim intRecCount As UInteger
+        Dim intSkip As UInteger
         Dim intMaxRecs As UInteger
         Dim lngOffset As ULong
         Dim mmhRec As New MTUMinHistory     ' Variable for extracting/storing data
 
         Dim dtvHistory As New DataView(table, "", "TimeStamp ASC", DataViewRowState.CurrentRows)
-        lngRecPerDay = dtvHistory.Count
+        intRecCount = dtvHistory.Count
         ' / is floating division, and the result is rounded when stored in a UInteger. This
         ' leaves room for one record fewer than would fit. For example, 100 rows with room for
-        ' 90 skip the 10 oldest through intTemp.
+        ' 90 skip the 10 oldest through intSkip.
         intMaxRecs = lngBlockSize / mmhRec.PackedLength - 1
-        If intMaxRecs < lngRecPerDay Then
-            intTemp = lngRecPerDay - intMaxRecs
+        If intMaxRecs < intRecCount Then
+            intSkip = intRecCount - intMaxRecs
         Else
-            intTemp = 0
+            intSkip = 0
         End If
 
         lngOffset = 0
         For Each dtrvThis As DataRowView In dtvHistory
-            If intTemp > 0 Then
-                intTemp -= 1
+            If intSkip > 0 Then
+                intSkip -= 1
             Else
                 mmhRec.TimeStamp = Date2UnixTime(CType(dtrvThis.Item("TimeStamp"), DateTime))
 
@@ -519,25 +519,25 @@ Module HistoryFile
         Fill_Buffer(bytes, lngBlockSize, &HFF)
         If table Is Nothing Then Exit Sub
 
-        Dim lngRecPerDay As UInteger     ' Records per day
-        Dim intTemp As UInteger
+        Dim intRecCount As UInteger
+        Dim intSkip As UInteger
         Dim intMaxRecs As UInteger
         Dim lngOffset As ULong
         Dim mmhRec As New OtherHistory     ' Variable for extracting/storing data
 
         Dim dtvHistory As New DataView(table, "", "TimeStamp ASC", DataViewRowState.CurrentRows)
-        lngRecPerDay = dtvHistory.Count
+        intRecCount = dtvHistory.Count
         intMaxRecs = lngBlockSize / mmhRec.PackedLength - 1
-        If intMaxRecs < lngRecPerDay Then
-            intTemp = lngRecPerDay - intMaxRecs
+        If intMaxRecs < intRecCount Then
+            intSkip = intRecCount - intMaxRecs
         Else
-            intTemp = 0
+            intSkip = 0
         End If
 
         lngOffset = 0
         For Each dtrvThis As DataRowView In dtvHistory
-            If intTemp > 0 Then
-                intTemp -= 1
+            If intSkip > 0 Then
+                intSkip -= 1
             Else
                 If blDayData Then
                     ' This adds back the day the loader subtracted when blDayData is True.
@@ -565,25 +565,25 @@ Module HistoryFile
         Fill_Buffer(bytes, lngBlockSize, &HFF)
         If table Is Nothing Then Exit Sub
 
-        Dim lngRecPerDay As UInteger     ' Records per day
-        Dim intTemp As UInteger
+        Dim intRecCount As UInteger
+        Dim intSkip As UInteger
         Dim intMaxRecs As UInteger
         Dim lngOffset As ULong
         Dim mmhRec As New MTUMonthHistory
 
         Dim dtvHistory As New DataView(table, "", "TimeStamp ASC", DataViewRowState.CurrentRows)
-        lngRecPerDay = dtvHistory.Count
+        intRecCount = dtvHistory.Count
         intMaxRecs = lngBlockSize / mmhRec.PackedLength - 1
-        If intMaxRecs < lngRecPerDay Then
-            intTemp = lngRecPerDay - intMaxRecs
+        If intMaxRecs < intRecCount Then
+            intSkip = intRecCount - intMaxRecs
         Else
-            intTemp = 0
+            intSkip = 0
         End If
 
         lngOffset = 0
         For Each dtrvThis As DataRowView In dtvHistory
-            If intTemp > 0 Then
-                intTemp -= 1
+            If intSkip > 0 Then
+                intSkip -= 1
             Else
                 If dtrvThis("TimeStamp") > Date.MinValue Then
                     mmhRec.TimeStamp = Date2UnixTime(CType(dtrvThis.Item("TimeStamp"), DateTime))

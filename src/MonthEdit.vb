@@ -16,7 +16,7 @@ Public Class MonthEdit
         End If
     End Sub
     Private Sub MyDataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles MyDataGridView1.KeyUp
-        Dim handled As Boolean
+        Dim notHandled As Boolean
         Dim col As Integer = MyDataGridView1.CurrentCell.ColumnIndex
         Utilities.SuspendDrawing(MyDataGridView1)
         Select Case e.KeyCode
@@ -32,9 +32,9 @@ Public Class MonthEdit
                 End If
             Case Else
                 ' signal key event was not handled
-                handled = True
+                notHandled = True
         End Select
-        If Not handled Then
+        If Not notHandled Then
             ' prevent key event from being fired twice
             e.SuppressKeyPress = True
         End If

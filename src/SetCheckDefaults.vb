@@ -148,10 +148,10 @@ Public Class SetCheckDefaults
                 Exit Sub
             End If
             ' The text converts to Single after passing IsNumeric, so "2.5" becomes 2.5.
-            Dim intPower As Single = tbxPower.Text
-            Dim intCost As Single = tbxCost.Text
+            Dim sngPower As Single = tbxPower.Text
+            Dim sngCost As Single = tbxCost.Text
             ' check that neither value is zero - if so, then implement zerofill
-            If intPower = 0 And intCost = 0 Then
+            If sngPower = 0 And sngCost = 0 Then
                 ' Both values being zero is the same as the zero-fill option, so the user has to
                 ' confirm it.
                 Dim dlgResult As DialogResult = MsgBox("The preferred way of specifying 'zero filling' is normally to " & _
@@ -164,7 +164,7 @@ Public Class SetCheckDefaults
                     Me.Visible = True
                     Exit Sub
                 End If
-            ElseIf (intPower < 0 And intCost > 0) Or (intPower > 0 And intCost < 0) Then
+            ElseIf (sngPower < 0 And sngCost > 0) Or (sngPower > 0 And sngCost < 0) Then
                 ' Opposite signs, for example power 5 with cost -1, need confirmation. A zero
                 ' paired with any nonzero value passes without a prompt.
                 Dim dlgResult As DialogResult = MsgBox("The Power and Cost values are of opposite sign " & _

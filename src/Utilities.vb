@@ -303,7 +303,7 @@ Module Utilities
         Dim structGapArray() As DataGap             'Defines which gaps need to be filled
         Dim intGapCount As Integer
         Dim intValidMinutes As Short                'Holds the number of minutes difference between two valid records
-        Dim sngGapCost As Decimal
+        Dim decGapCost As Decimal
         Dim sngGapPower As Single
         Dim dtLastTime As Date = Date.MaxValue
         '
@@ -385,7 +385,7 @@ Module Utilities
             If dtLastTime = Date.MaxValue Then
                 dtLastTime = dtTempEnd
                 sngGapPower = View.Item("Power")
-                sngGapCost = View.Item("Cost")
+                decGapCost = View.Item("Cost")
             Else
                 If dtTempEnd = dtLastTime Then                      'timestamps match (duplicate entries)
                     ' With DupDeleteSetting.None no duplicate is recorded and the carried values
@@ -401,7 +401,7 @@ Module Utilities
                         ' carried values still move on, since the last row visited is the one kept.
                         If datDupStart(intDupCount - 1) = dtLastTime Then
                             sngGapPower = View.Item("Power")
-                            sngGapCost = View.Item("Cost")
+                            decGapCost = View.Item("Cost")
                             Continue For
                         End If
                         datDupStart(intDupCount) = dtLastTime       'Go to the next entry in the array
@@ -416,7 +416,7 @@ Module Utilities
                     structGapArray(intGapCount).IntervalType = dura
                     structGapArray(intGapCount).LastValidRecord = dtLastTime
                     structGapArray(intGapCount).NextValidRecord = dtTempEnd
-                    structGapArray(intGapCount).LastCost = sngGapCost
+                    structGapArray(intGapCount).LastCost = decGapCost
                     structGapArray(intGapCount).LastPower = sngGapPower
                     structGapArray(intGapCount).NextCost = View.Item("Cost")
                     structGapArray(intGapCount).NextPower = View.Item("Power")
@@ -428,7 +428,7 @@ Module Utilities
                     structGapArray(intGapCount).IntervalType = dura
                     structGapArray(intGapCount).LastValidRecord = dtLastTime
                     structGapArray(intGapCount).NextValidRecord = dtTempEnd
-                    structGapArray(intGapCount).LastCost = sngGapCost
+                    structGapArray(intGapCount).LastCost = decGapCost
                     structGapArray(intGapCount).LastPower = sngGapPower
                     structGapArray(intGapCount).NextCost = View.Item("Cost")
                     structGapArray(intGapCount).NextPower = View.Item("Power")
@@ -439,7 +439,7 @@ Module Utilities
                 End If
                 dtLastTime = dtTempEnd
                 sngGapPower = View.Item("Power")
-                sngGapCost = View.Item("Cost")
+                decGapCost = View.Item("Cost")
             End If
         Next
         'RedDim arrays to the correct size
