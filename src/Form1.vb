@@ -1375,7 +1375,7 @@ Archive_Data_Inconsistent:
 
     Private Sub MonthView_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MonthView.CellEnter
         'Fires when we select a cell
-        'Step 1 - Set flag if we need to make changes after cell double-click
+        'Set flag if we need to make changes after cell double-click
         If e.ColumnIndex <> 2 Then Exit Sub
         If blCurrIsSpyder Then Exit Sub
         ' The cost cell of an MTU billing view is read-only while selected, so a double-click
@@ -1396,7 +1396,7 @@ Archive_Data_Inconsistent:
 
     Private Sub MonthView2_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MonthView2.CellEnter
         'Fires when we select a cell
-        'Step 1 - Set flag if we need to make changes after cell double-click
+        'Set flag if we need to make changes after cell double-click
         If e.ColumnIndex <> 2 Then Exit Sub
         If blCurrIsSpyder Then Exit Sub
         MonthView2.CurrentCell.ReadOnly = True

@@ -104,8 +104,7 @@ Module Globals
     Friend TEDECCAddress As String = Nothing
     Friend SpyderCount As Integer
     ''' <summary>
-    ''' Used as the day of month for every monthly timestamp. Values 1 to 28 exist in every month;
-    ''' larger values fail for shorter months.
+    ''' Used as the day of month for every monthly timestamp; a shorter month uses its last day.
     ''' </summary>
     Friend MeterReadDay As Integer
     Friend GapFillDefault As GapFillSetting = GapFillSetting.None

@@ -60,7 +60,7 @@ Module HistoryFile
                     lngOffset = &H68000 + &H6000 * i
                     ParseHistoryData(bytFileData, lngOffset, &H6000UL, tblSP_minData(i), False, &HA4)
 
-                    'Load SPA day data
+                    'Load SPA hours data
                     lngOffset = &H128000 + &H2000 * i
                     ' Channel hour and day blocks use header &HA5 and the rest use &HA4. The
                     ' save side passes the same bytes, or the next load throws on the header
@@ -71,7 +71,7 @@ Module HistoryFile
                     lngOffset = &H168000 + &H1000 * i
                     ParseHistoryData(bytFileData, lngOffset, &H1000UL, tblSP_MData(i), False, &HA4)
 
-                    'Load SPA Year data
+                    'Load SPA day data
                     lngOffset = &H188000 + &H2000 * i
                     ParseHistoryData(bytFileData, lngOffset, &H2000UL, tblSP_DData(i), True, &HA5)
                 End If
@@ -428,14 +428,14 @@ Module HistoryFile
                     outstrm.Seek(lngOffset, System.IO.SeekOrigin.Begin)
                     outstrm.Write(bytBuffer, 0, &H2000)
 
-                    'SPA days data
+                    'SPA month data
                     lngOffset = &H168000 + &H1000 * intLoop
                     ReDim bytBuffer(&H1000 - 1)     ' Create the right size buffer
                     AssembleHistoryData(bytBuffer, &H1000UL, tblSP_MData(intLoop))
                     outstrm.Seek(lngOffset, System.IO.SeekOrigin.Begin)
                     outstrm.Write(bytBuffer, 0, &H1000)
 
-                    'SPA month data
+                    'SPA days data
                     lngOffset = &H188000 + &H2000 * intLoop
                     ReDim bytBuffer(&H2000 - 1)     ' Create the right size buffer
                     AssembleHistoryData(bytBuffer, &H2000UL, tblSP_DData(intLoop), &HA5, True)
