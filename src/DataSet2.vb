@@ -232,10 +232,6 @@ Partial Class DataSet2
                 Me("PF") = value
             End Set
         End Property
-
-        Public Function IsVoltageNull() As Boolean
-            Return IsNull("Voltage")
-        End Function
     End Class
 
     Public Class MTUBPeriodDataRow
